@@ -247,7 +247,7 @@ Partial Public Class Form1
         Dim sampling_step As TimeSpan
         Dim time As TimeSpan
 
-        For vane = 1 To 90
+        For vane As Integer = 1 To 90
             Dim entries As Byte = 0
             For i = 0 To Exelist_Size
                 If vane = Exelist_vane(i) Then
