@@ -1,0 +1,50 @@
+Public Class ProgramTests
+
+    Private Const TwoGroups As String =
+        "Prog = 1  G 1  T 06:00  D 100  E 1  W 1    " & vbCrLf &
+        "Prog = 2  G 2  T 06:05  D 100  E 1  W 1    " & vbCrLf &
+        "Group = 001 M=001 P=100 S=1=10:00/9=05:00" & vbCrLf &
+        "Group = 002 M=001 P=100 S=3=02:00" & vbCrLf
+
+    <Fact>
+    Public Sub Editor_OK_saves_the_prg_and_rebuilds_the_run_list()
+        Using s As New Site()
+            s.Answer(Sub(f)
+                         Dim editor = DirectCast(f, Form4)
+                         editor.DGV_Programs.Rows.Add("2", "2", "07:30", "100", "1", "1")
+                         editor.DGV_Groups.Rows(1).Cells(3).Value = "3=04:00"
+                         s.Answer(Sub(box) box.Close())
+                         editor.Button1.PerformClick()
+                     End Sub)
+            s.Form.ΣΥΝΤΑΞΗΠΡΟΓΡΑΜΜΑΤΟΣToolStripMenuItem.PerformClick()
+            Dim saved = File.ReadAllText(Path.Combine(s.Dir, "C:/WATERNET/PROGRAMMS/site.prg"))
+            Assert.Contains("Prog = 2  G 2  T 07:30  D 100  E 1  W 1", saved)
+            Assert.Contains("Group = 002 M=001 P=000 S=3=04:00", saved)
+            s.Form.List_per_Hour.PerformClick()
+            Assert.Contains("  2 | 1 |   3 |  1 |  1 |  07:30:06 | 00:04:00 |  07:34:06", s.Form.Programm_RichTextBox.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Run_lists_by_time_vane_and_node()
+        Using s As New Site(prg:=TwoGroups)
+            s.Form.List_per_Hour.PerformClick()
+            Dim text = s.Form.Programm_RichTextBox.Text
+            Assert.Contains("  1 | 1 |   1 |  1 |  1 |  06:00:06 | 00:10:00 |  06:10:06", text)
+            Assert.Contains("  1 | 1 |  MV |  1 |  1 |  06:10:12 | 00:05:00 |  06:15:12", text)
+            ' Group 2 starts before group 1 ends: a collision.
+            Assert.Contains("  2 | 1 |   3 |  1 |  1 |  06:05:06#| 00:02:00 |  06:07:06", text)
+
+            s.Form.List_per_Vane.PerformClick()
+            text = s.Form.Programm_RichTextBox.Text
+            Assert.Contains("    1   1   06:00:06   00:10:00", text)
+            Assert.Contains("   MV   1   06:10:12   00:05:00", text)
+
+            s.Form.List_per_Node.PerformClick()
+            text = s.Form.Programm_RichTextBox.Text
+            Assert.Contains("    2   1     1    06:00:06   00:10:00", text)
+            Assert.Contains("    3   1    MV    06:10:12   00:05:00", text)
+            Assert.Contains("        2     3    06:05:06   00:02:00", text)
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,19 @@
+
+Public Class StartupTests
+
+    <Fact>
+    Public Sub Startup_reads_the_site_opens_the_line_and_draws_the_map()
+        Using s As New Site()
+            Assert.True(s.Form.SerialPort1.IsOpen)
+            Assert.Equal("/dev/ttyACM0", s.Form.SerialPort1.PortName)
+            Dim boxes = s.Form.PictureBox1.Controls.OfType(Of Button)().Select(Function(b) b.Text).ToList()
+            Assert.Equal({"1", "2", "3"}, boxes.OrderBy(Function(x) x))
+            Dim vanes = s.Form.PictureBox1.Controls.OfType(Of Label)().Where(Function(l) l.BorderStyle = BorderStyle.FixedSingle).Select(Function(l) l.Text).ToList()
+            Assert.Equal({"1", "2", "3", "MV"}, vanes.OrderBy(Function(x) x))
+            Assert.Equal(New Point(300, 60), s.Form.PictureBox1.Controls.OfType(Of Button)().First(Function(b) b.Text = "3").Location)
+            Assert.Equal(1, GlobalVariables.Wprograms.Count)
+            Assert.Equal("1=10:00/2=05:00", GlobalVariables.Grouppar(1).Vstring)
+            Assert.True(s.PumpUntil(5000, Function() s.Frames(&H25, 24, Asc("Z"), Asc("U")).Count > 0))
+        End Using
+    End Sub
+End Class
