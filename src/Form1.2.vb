@@ -548,10 +548,10 @@ Partial Public Class Form1
         Hum_Set_Panel.Visible = False
     End Sub
     Private Sub Hum_100_Click(sender As Object, e As EventArgs) Handles Hum_H.Click
-
+        Set_Hum_value(4, "100")
     End Sub
     Private Sub Hum_00_Click(sender As Object, e As EventArgs) Handles Hum_L.Click
-
+        Set_Hum_value(5, "0")
     End Sub
     Private Sub Vane_Click(sender As Object, e As MouseEventArgs) 'MouseEventArgs is not easy at all
         Dim X As String

@@ -17,7 +17,7 @@ Public Class ProgramTests
                          editor.Button1.PerformClick()
                      End Sub)
             s.Form.ΣΥΝΤΑΞΗΠΡΟΓΡΑΜΜΑΤΟΣToolStripMenuItem.PerformClick()
-            Dim saved = File.ReadAllText(Path.Combine(s.Dir, "C:/WATERNET/PROGRAMMS/site.prg"))
+            Dim saved = File.ReadAllText(s.Here("C:/WATERNET/PROGRAMMS/site.prg"))
             Assert.Contains("Prog = 2  G 2  T 07:30  D 100  E 1  W 1", saved)
             Assert.Contains("Group = 002 M=001 P=000 S=3=04:00", saved)
             s.Form.List_per_Hour.PerformClick()

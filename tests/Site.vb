@@ -111,6 +111,30 @@ Public Class Site
         t.Start()
     End Sub
 
+    ''' <summary>Answers a file dialog: types the path and presses Open or Save.</summary>
+    Public Shared Function Pick(file As String) As Action(Of Form)
+        Return Sub(dialog)
+                   dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                   dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>A private field of the form, which the tests can't reach otherwise.</summary>
+    Public Function Field(name As String) As Object
+        Return GetType(Form1).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Form)
+    End Function
+
+    ''' <summary>Raises a mouse event (OnMouseDown, OnMouseUp, OnMouseClick) on a control.</summary>
+    Public Shared Sub Mouse(c As Control, handler As String, button As MouseButtons, Optional at As Point = Nothing)
+        GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(button, 1, at.X, at.Y, 0)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A path in the site's working directory.</summary>
+    Public Function Here(ParamArray parts() As String) As String
+        Return Path.Combine({Dir}.Concat(parts).ToArray())
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Form.Timer1.Enabled = False
         Form.Timer2.Enabled = False
