@@ -85,7 +85,7 @@ Partial Public Class Form1
         If Not Integer.TryParse(Wait_time.Text, waitstep) Then waitstep = 0
 
         exestep = 0
-        For v = 0 To Wprograms.Count - 1
+        For v As Integer = 0 To Wprograms.Count - 1
             node = Wprograms(v).Ugroup
             If node > 0 Then
                 Dim Pperc As Integer = Wprograms(v).Dperc

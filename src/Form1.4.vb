@@ -635,9 +635,8 @@ L3:
                 End If
             Loop
             FileClose(1)
-            ' The folder is everything before the last "\". A path without one throws, and the
-            ' error is shown by the Catch.
-            Last_dir = path.Substring(0, path.LastIndexOf("\"))
+            ' The folder of the loaded file.
+            Last_dir = System.IO.Path.GetDirectoryName(path)
 
 
         Catch Ex As Exception

@@ -4,8 +4,9 @@ Imports System.IO.Ports
 
 ''' <summary>
 ''' A site for one test: a working directory with Waternet.ini and a .prg, Form1 started in it as
-''' the program starts it, and the base end of the serial line (tests/run.sh links the program end
-''' as /dev/ttyACM0 and this end as BaseEnd).
+''' the program starts it, and on the base end of the serial line (tests/run.sh links the program
+''' end as /dev/ttyACM0 and this end as BaseEnd) the test itself or, given nodes, the base
+''' station stand-in with those nodes.
 ''' </summary>
 Public Class Site
     Implements IDisposable
@@ -29,9 +30,10 @@ Public Class Site
     Public ReadOnly Dir As String
     Public ReadOnly Form As Form1
     Public ReadOnly Line As SerialPort
+    Private ReadOnly Station As Process
     Private ReadOnly heard As New List(Of Byte())
 
-    Public Sub New(Optional ini As String = Site.Ini, Optional prg As String = Site.Prg)
+    Public Sub New(Optional ini As String = Site.Ini, Optional prg As String = Site.Prg, Optional nodes As String = Nothing)
         Dir = Path.Combine(Path.GetTempPath(), "waternet-" & Guid.NewGuid().ToString("N"))
         For Each d As String In {"PROGRAMMS", "LOGS", "INI"}
             Directory.CreateDirectory(Path.Combine(Dir, "C:", "WATERNET", d))
@@ -43,8 +45,13 @@ Public Class Site
         Array.Clear(GlobalVariables.Grouppar, 0, GlobalVariables.Grouppar.Length)
         GlobalVariables.Wprograms.Clear()
         GlobalVariables.picturefile = Nothing
-        Line = New SerialPort(BaseEnd, 19200) With {.ReadTimeout = 20, .WriteTimeout = 200}
-        Line.Open()
+        If nodes Is Nothing Then
+            Line = New SerialPort(BaseEnd, 19200) With {.ReadTimeout = 20, .WriteTimeout = 200}
+            Line.Open()
+        Else
+            Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BaseStation.exe")
+            Station = Process.Start(New ProcessStartInfo("mono", exe & " " & BaseEnd & " " & nodes) With {.UseShellExecute = False})
+        End If
         Form = New Form1()
         Form.Show()
         Pump(300)
@@ -73,7 +80,7 @@ Public Class Site
     ''' <summary>Splits what the program wrote into frames: keep-alive 4 bytes, net check 6, others 26.</summary>
     Private pending As New List(Of Byte)
     Private Sub Listen()
-        Do While Line.IsOpen AndAlso Line.BytesToRead > 0
+        Do While Line IsNot Nothing AndAlso Line.IsOpen AndAlso Line.BytesToRead > 0
             pending.Add(CByte(Line.ReadByte()))
         Loop
         Do While pending.Count > 0
@@ -139,7 +146,8 @@ Public Class Site
         Form.Timer1.Enabled = False
         Form.Timer2.Enabled = False
         If Not Form.IsDisposed Then Form.Close()
-        Line.Close()
+        If Line IsNot Nothing Then Line.Close()
+        If Station IsNot Nothing Then Station.Kill()
         Application.DoEvents()
     End Sub
 End Class

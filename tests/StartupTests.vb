@@ -16,4 +16,12 @@ Public Class StartupTests
             Assert.True(s.PumpUntil(5000, Function() s.Frames(&H25, 24, Asc("Z"), Asc("U")).Count > 0))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Startup_with_an_empty_program_opens_the_line()
+        Using s As New Site(prg:="")
+            Assert.True(s.Form.SerialPort1.IsOpen)
+            Assert.Equal(0, GlobalVariables.Wprograms.Count)
+        End Using
+    End Sub
 End Class

@@ -13,4 +13,4 @@ if [ -z "$DISPLAY" ]; then
     export DISPLAY=:97
 fi
 for i in $(seq 50); do [ -e /tmp/waternet-base ] && break; sleep 0.2; done
-MONO_IOMAP=all LD_PRELOAD=$root/stubs/modemlines.so dotnet test tests/WaterNet.Tests.vbproj "$@"
+MONO_IOMAP=all LD_PRELOAD=$root/stubs/preload.so timeout 1800 dotnet test tests/WaterNet.Tests.vbproj "$@"
