@@ -18,7 +18,7 @@ cd "$site"
 rm -f /tmp/waternet-base
 bash "$root/stubs/line.sh" /tmp/waternet-base &
 line=$!
-trap 'kill $base $line 2>/dev/null' EXIT
+trap 'kill $base $line 2>/dev/null; wait $line' EXIT
 for i in $(seq 50); do [ -e /tmp/waternet-base ] && break; sleep 0.2; done
 export LD_PRELOAD=$root/stubs/preload.so MONO_IOMAP=all
 mono "$root/stubs/BaseStation/bin/Debug/net48/BaseStation.exe" /tmp/waternet-base $nodes &

@@ -61,8 +61,7 @@ Public Class MenuTests
             Assert.False(s.Form.Parameter_Panel.Visible)
             Assert.Contains("Global% = 80", File.ReadAllText(s.Here("Waternet.ini")))
 
-            s.Form.Password_TextBox.Text = "9743"
-            s.Form.Password_button.PerformClick()
+            s.Technician("9743")
             s.Form.SettingsToolStripMenuItem.PerformClick()
             Assert.True(s.Form.Settings_panel.Visible)
             s.Form.NDR_value.Text = "12"

@@ -47,4 +47,51 @@ Public Class ProgramTests
             Assert.Contains("        2     3    06:05:06   00:02:00", text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Program_saved_and_opened_again_gives_the_same_run_list()
+        Using s As New Site(prg:=TwoGroups)
+            s.Form.List_per_Hour.PerformClick()
+            Dim before = s.Form.Programm_RichTextBox.Text
+            Dim copy = s.Here("C:/WATERNET/PROGRAMMS/copy.prg")
+            s.Answer(Site.Pick(copy))
+            s.Form.ΣΩΣΙΜΟToolStripMenuItem.PerformClick()
+            Assert.Equal(copy, GlobalVariables.Prog_File)
+            File.WriteAllText(s.Here("C:/WATERNET/PROGRAMMS/other.prg"), Site.Prg)
+            For Each prg In {"other.prg", "copy.prg"}
+                s.Answer(Site.Pick(s.Here("C:/WATERNET/PROGRAMMS", prg)))
+                s.Form.ΦΟΡΤΩΜΑToolStripMenuItem.PerformClick()
+                s.Form.List_per_Hour.PerformClick()
+                Assert.Equal(prg = "copy.prg", before = s.Form.Programm_RichTextBox.Text)
+            Next
+            Assert.EndsWith("(copy.prg)  (/dev/ttyACM0)", s.Form.Text)
+        End Using
+    End Sub
+
+    Private Shared Function Column(s As Site, letter As String) As String()
+        Return s.Form.Send_progarm_panel.Controls.OfType(Of TextBox)().Where(Function(b) b.Name.StartsWith(letter)).OrderBy(Function(b) b.Name).Select(Function(b) b.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Resend_starts_every_node_from_step_0()
+        Using s As New Site(nodes:="2 3")
+            Assert.True(s.PumpUntil(8000, Function() CType(s.Field("Node_ComTimeout"), Short())(3) > 0))
+            s.Form.ΕΠΑΝΑ_ΑΠΟΣΤΟΛΗToolStripMenuItem.PerformClick()
+            Assert.Equal({"SEND", "0", "0"}, Column(s, "C"))
+            Assert.True(s.PumpUntil(20000, Function() Column(s, "D").SequenceEqual({" OK ", "4", "4"})))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Send_percents_only_completes_with_an_ack_per_packet()
+        Using s As New Site(nodes:="2 3")
+            Assert.True(s.PumpUntil(8000, Function() CType(s.Field("Node_ComTimeout"), Short())(3) > 0))
+            s.Form.ΑΠΟΣΤΟΛΗΠΟΣΟΣΤΩΝΔΙΑΡΚΕΙΑΣToolStripMenuItem.PerformClick()
+            Assert.Equal(CByte(3), s.Field("Send_mode"))
+            Assert.Equal({"STEPS", "1", "1"}, Column(s, "B"))
+            Assert.True(s.PumpUntil(20000, Function() Column(s, "D").SequenceEqual({" OK ", "1", "0"})))
+            Assert.True(s.PumpUntil(20000, Function() CByte(s.Field("Send_mode")) = 0))
+            Assert.False(s.Form.Send_progarm_panel.Visible)
+        End Using
+    End Sub
 End Class

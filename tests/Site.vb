@@ -142,6 +142,13 @@ Public Class Site
         Return Path.Combine({Dir}.Concat(parts).ToArray())
     End Function
 
+''' <summary>Gives the technician password through ΚΩΔΙΚΟΣ ΤΕΧΝΙΚΟΥ.</summary>
+    Public Sub Technician(password As String)
+        Form.ΚΩΔΙΚΟΣΤΕΧΝΙΚΟΥToolStripMenuItem.PerformClick()
+        Form.Password_TextBox.Text = password
+        Form.Password_button.PerformClick()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Form.Timer1.Enabled = False
         Form.Timer2.Enabled = False

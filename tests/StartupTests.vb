@@ -24,4 +24,18 @@ Public Class StartupTests
             Assert.Equal(0, GlobalVariables.Wprograms.Count)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Exit_counts_down_saves_the_ini_and_closes_the_port()
+        Using s As New Site()
+            Dim clock = Diagnostics.Stopwatch.StartNew()
+            s.Form.ΕΞΟΔΟΣToolStripMenuItem.PerformClick()
+            Assert.InRange(clock.ElapsedMilliseconds, 10000, 15000)
+            Assert.True(s.Form.IsDisposed)
+            Assert.False(s.Form.SerialPort1.IsOpen)
+            Dim ini = File.ReadAllText(s.Here("Waternet.ini"))
+            Assert.Contains("Node = N=003 X=0300 Y=0060", ini)
+            Assert.Contains("Vane = V=009 X=0340 Y=0150 N=034", ini)
+        End Using
+    End Sub
 End Class

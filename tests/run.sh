@@ -6,7 +6,7 @@ root=$PWD
 rm -f /tmp/waternet-base
 bash stubs/line.sh &
 line=$!
-trap 'kill $line $xvfb 2>/dev/null' EXIT
+trap 'kill $line $xvfb 2>/dev/null; wait $line' EXIT
 if [ -z "$DISPLAY" ]; then
     Xvfb :97 -screen 0 1600x1200x24 >/dev/null 2>&1 &
     xvfb=$!
