@@ -77,8 +77,8 @@ Public Class Site
         Return True
     End Function
 
+        Private pending As New List(Of Byte)
     ''' <summary>Splits what the program wrote into frames: keep-alive 4 bytes, net check 6, others 26.</summary>
-    Private pending As New List(Of Byte)
     Private Sub Listen()
         Do While Line IsNot Nothing AndAlso Line.IsOpen AndAlso Line.BytesToRead > 0
             pending.Add(CByte(Line.ReadByte()))

@@ -187,12 +187,11 @@ Module BaseStation
 
     Private Sub Tick()
         For Each n In Nodes.Values
-            If n.Vanes.Skip(1).Any(Function(v) v.Status = 5 AndAlso v.Until <= T()) Then
-                For Each v In n.Vanes.Skip(1).Where(Function(x) x.Status = 5 AndAlso x.Until <= T())
-                    v.Status = 6
-                Next
-                VaneReport(n)
-            End If
+            Dim runOut = n.Vanes.Skip(1).Where(Function(v) v.Status = 5 AndAlso v.Until <= T()).ToList()
+            For Each v In runOut
+                v.Status = 6
+            Next
+            If runOut.Count > 0 Then VaneReport(n)
             If T() >= n.NextStatus Then
                 ' Status: battery, clock, neighbours, next run, version.
                 n.NextStatus += 10
