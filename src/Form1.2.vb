@@ -31,7 +31,7 @@ Partial Public Class Form1
 
 
     Dim Node_show(Maxnodes) As Byte
-    Dim Node_vane_steps(Maxnodes, 5) As Byte
+    Dim Node_vane_steps(Maxnodes, 9) As Byte
 
     Dim Node_Prg_time(Maxnodes, maxnodesteps) As Integer
     Dim Node_Prg_day(Maxnodes, maxnodesteps) As Byte
@@ -100,7 +100,7 @@ Partial Public Class Form1
     Dim Node_Vers(Maxnodes) As Byte
     Dim Node_Temp(Maxnodes) As Byte
 
-    Dim Node_vane(Maxnodes, 5) As Byte
+    Dim Node_vane(Maxnodes, 9) As Byte
     Dim Node_nb(Maxnodes, 13) As Byte
     Dim Node_rs(Maxnodes, 13) As Byte
 
@@ -319,9 +319,8 @@ Partial Public Class Form1
 
         p = 0
         For k = 1 To GlobalVariables.Vane_no - 1
-            ' Vnode packs node and slot as node * 10 + slot. For example, 34 gives node 3 (3.4
-            ' rounded into a Short) and slot 4.
-            N = GlobalVariables.vanepar(k).Vnode / 10
+            ' Vnode packs node and slot as node * 10 + slot. For example, 34 gives node 3 and slot 4.
+            N = GlobalVariables.vanepar(k).Vnode \ 10
             nd = GlobalVariables.vanepar(k).Vnode Mod 10
             ' Arrays declared with (Maxnodes) run 0 to 50, but this test also drops node 50. Node
             ' 0 and out-of-range nodes get no box and no vane marker.
@@ -334,15 +333,15 @@ Partial Public Class Form1
                 If Show_nodes.Checked Then
                     node_Box(N).Visible = True
                     If Show_info.Checked Then
-                        Ninfo(N).Location = New Point(Node_Location(N).X, Node_Location(N).Y + 30)
                         ' Ninfo exists only for nodes above 1.
+                        If N > 1 Then Ninfo(N).Location = New Point(Node_Location(N).X, Node_Location(N).Y + 30)
                         If N > 1 Then Ninfo(N).Visible = True
                     Else
-                        Ninfo(N).Visible = False
+                        If N > 1 Then Ninfo(N).Visible = False
                     End If
                 Else
                     node_Box(N).Visible = False
-                    Ninfo(N).Visible = False
+                    If N > 1 Then Ninfo(N).Visible = False
                 End If
 
                 ' Only slots 0 to 4 get vane controls. Slot 0 still creates the labels but keeps
@@ -605,10 +604,11 @@ Partial Public Class Form1
         Vane_control_Panel.Visible = False
     End Sub
     Private Sub VCP_Vave_on_Click(sender As Object, e As EventArgs) Handles VCP_Vave_on.Click
-        Dim mtm As Short = VCP_Vave_on_time.Text
+        Dim mtm As Short
         ' On-times from 1 to 19 are raised to 20, for example 5 becomes 20. Zero and negative
-        ' values pass through unchanged. Text that is not a number throws on the conversion to
-        ' Short.
+        ' values pass through unchanged. Text that is not a number sends nothing and leaves the
+        ' panel open.
+        If Short.TryParse(VCP_Vave_on_time.Text, mtm) = False Then Return
         If mtm > 0 And mtm < 20 Then
             mtm = 20
             VCP_Vave_on_time.Text = 20
@@ -631,7 +631,7 @@ Partial Public Class Form1
         Dim g As Short
 
 
-        ' Only slots 1 to 4 are cleared. Slots 0 and 5 keep earlier values.
+        ' Only slots 1 to 4 are cleared. Slots 0 and 5 to 9 keep earlier values.
         For nd = 1 To Maxnodes
             Node_vane(nd, 1) = 0
             Node_vane(nd, 2) = 0
@@ -643,7 +643,7 @@ Partial Public Class Form1
 
             Vnod = GlobalVariables.vanepar(vn).Vnode             ' assume 1-91, ie 1-(9) Vanes and Node state at position 1 i.e N7
             nd = Vnod Mod 10
-            g = Vnod / 10
+            g = Vnod \ 10
             ' For example, Vnode 23 stores vn in Node_vane(2,3). If a later vane has the same node
             ' and slot, it overwrites the earlier one.
             Node_vane(g, nd) = vn
@@ -664,7 +664,7 @@ Partial Public Class Form1
             If Vane(k) IsNot Nothing Then
                 If Vane(k).Visible Then
                     p1 = Vane(k).Location
-                    n = GlobalVariables.vanepar(k).Vnode / 10
+                    n = GlobalVariables.vanepar(k).Vnode \ 10
                     If n > 0 And n < Maxnodes Then
                         If node_Box(n) IsNot Nothing Then
                             p2 = node_Box(n).Location

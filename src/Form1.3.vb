@@ -159,10 +159,9 @@ Partial Public Class Form1
             dur = Exelist_dur(x)
             vane = Exelist_vane(x)
             vnode = vanepar(vane).Vnode
-            ' Vnode holds node * 10 + local vane. The local vane must be 1-4 because the quotient
-            ' is rounded: 34 gives node 3, but 35 would give node 4.
+            ' Vnode holds node * 10 + local vane: 34 gives node 3 and vane 4.
             vane = vnode Mod 10
-            node = vnode / 10
+            node = vnode \ 10
             stepno = Node_steps_cnt(node)
             ' Steps beyond 80 per node are dropped without notice.
             If stepno < 80 Then
@@ -595,7 +594,7 @@ Partial Public Class Form1
         ' Bit 7 of the packet number marks the final packet, and bit 6 marks the node that drives
         ' the master vane.
         If stst = n Then TXbuff(5) = cnt + 128  'Last step of program 
-        action = vanepar(Masterno).Vnode / 10
+        action = vanepar(Masterno).Vnode \ 10
         If Node = action Then TXbuff(5) = TXbuff(5) + 64
         Call sent_TXbuff(26)    'Send TXbuff to serial port
         Call Rtb2_TXbuff(26)    'Show in RichTextBox2 what sends

@@ -169,7 +169,7 @@ L3:
         ' D is halved with round-half-to-even, then sent low byte first. For example, D = 600
         ' gives 300, so byte 8 is &H2C and byte 9 is 1.
         D = D / 2.0
-        Cn = vanepar(Vn).Vnode / 10.0
+        Cn = vanepar(Vn).Vnode \ 10
         ' Vn1 is the units digit of Vnode.
         Vn1 = vanepar(Vn).Vnode Mod 10
 
@@ -198,7 +198,7 @@ L3:
         For bufIdx = 0 To 30
             TXbuff(bufIdx) = 0
         Next
-        Cn = vanepar(Vn).Vnode / 10.0
+        Cn = vanepar(Vn).Vnode \ 10
         Vn1 = vanepar(Vn).Vnode Mod 10
         TXbuff(0) = 3         'CMD_SEND_VANE
         TXbuff(1) = 24      'TXbuf_len

@@ -104,7 +104,7 @@ Partial Public Class Form1
         Dim node As Short
         Programm_RichTextBox.Clear()
         For k As Short = 1 To GlobalVariables.Vane_no - 1
-            node = GlobalVariables.vanepar(k).Vnode / 10
+            node = GlobalVariables.vanepar(k).Vnode \ 10
             If node > 0 Then
                 If k = Masterno Then
                     Vanename = "MV"

@@ -47,5 +47,28 @@ Public Class BaseStationTests
             Assert.Contains("|  2 |    ON   |", s.Form.RichTextBox2.Text)
             Assert.Contains("|  2 |   OFF   |", s.Form.RichTextBox2.Text)
         End Using
+
+        ' Vane 3 moved to slot 5 of node 3 in the grid: ON and OFF still go to node 3; an empty
+        ' on-time sends nothing.
+        Using s As New Site()
+            s.Technician("9743")
+            s.Answer(Sub(f)
+                         DirectCast(f, formT).DGV_Vanes.Rows(2).Cells(1).Value = "35"
+                         DirectCast(f, formT).Button1.PerformClick()
+                     End Sub)
+            s.Form.Set_Nodes_Vanes_MenuItem.PerformClick()
+            Assert.Null(CType(s.Field("node_Box"), Button())(4))
+            Dim vane = CType(s.Field("Vane"), Label())(3)
+            Site.Mouse(vane, "OnClick", MouseButtons.Right)
+            s.Form.VCP_Vave_on_time.Text = ""
+            s.Form.VCP_Vave_on.PerformClick()
+            Assert.True(s.Form.Vane_control_Panel.Visible)
+            s.Form.VCP_Vave_on_time.Text = "60"
+            s.Form.VCP_Vave_on.PerformClick()
+            Assert.True(s.PumpUntil(9000, Function() s.Frames(3, 24, 0, 3, 2, 3, 2, 5).Count = 1))
+            Site.Mouse(vane, "OnClick", MouseButtons.Right)
+            s.Form.VCP_Vave_off.PerformClick()
+            Assert.True(s.PumpUntil(9000, Function() s.Frames(3, 24, 0, 3, 2, 3, 3, 5).Count = 1))
+        End Using
     End Sub
 End Class

@@ -18,10 +18,20 @@ Public Class StartupTests
     End Sub
 
     <Fact>
-    Public Sub Startup_with_an_empty_program_opens_the_line()
+    Public Sub Startup_with_an_empty_program_or_vanes_on_node_1_and_slot_7_opens_the_line()
         Using s As New Site(prg:="")
             Assert.True(s.Form.SerialPort1.IsOpen)
             Assert.Equal(0, GlobalVariables.Wprograms.Count)
+        End Using
+        ' A vane on the base (node 1) and one in slot 7 of node 3, in the program.
+        Using s As New Site(ini:=Site.Ini & "Vane = V=004 X=0400 Y=0150 N=011 I=000 A=000 P=000 T=000 H=000 S=000 R=000 D=base" & vbCrLf &
+                                 "Vane = V=005 X=0460 Y=0150 N=037 I=000 A=000 P=000 T=000 H=000 S=000 R=000 D=far" & vbCrLf,
+                            prg:=Site.Prg.Replace("2=05:00", "5=05:00"))
+            Assert.True(s.Form.SerialPort1.IsOpen)
+            Dim boxes = CType(s.Field("node_Box"), Button())
+            Assert.NotNull(boxes(1))
+            Assert.Null(boxes(4))
+            Assert.True(CType(s.Field("Vane"), Label())(4).Visible)
         End Using
     End Sub
 
