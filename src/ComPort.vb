@@ -13,8 +13,8 @@ Public Class ComPort
         ' The operator can only pick a listed port, not type one.
         CombPort.DropDownStyle = ComboBoxStyle.DropDownList         'ADJUST COMBO BOX SO THAT IT DOESNT LOOK LIKE A BOX
         CombPort.DroppedDown = True                                 'SHOW PORTS LIST
-        ' Porta changes here on load and refresh, even if the form is cancelled later.
-        GlobalVariables.Porta = CStr(CombPort.SelectedItem)         'DEFAULT PORT or first port 
+        ' The current port is selected when listed, else the first; Porta itself changes only on OK.
+        If Array.IndexOf(M_port, GlobalVariables.Porta) >= 0 Then CombPort.SelectedItem = GlobalVariables.Porta 'DEFAULT PORT or first port 
     End Sub
 
     Private Sub OKclick(sender As Object, e As EventArgs) Handles OKButton.Click

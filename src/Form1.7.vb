@@ -18,7 +18,7 @@ End Class
     ''' </summary>
     Public Class GlobalVariables
     ''' <summary>
-    ''' Default only; the port selection form overwrites it with the chosen or first listed port.
+    ''' Default only; the port selection form overwrites it with the chosen port.
     ''' </summary>
     Public Shared Porta As String = "com1"
     Public Shared Baudrate As Integer = 115200

@@ -22,7 +22,8 @@ Public Class Form4
         Dim prog As GlobalVariables.Wprogramm
         Dim row As DataGridViewRow
 
-        ' Non-numeric text or a start that is no time throws here, as in formT.
+        ' Non-numeric text or a start that is no time throws here, as in formT; Button1_Click
+        ' then puts the programs and groups back.
         Wprograms.Clear()
         For Each row In DGV_Programs.Rows
             If row.IsNewRow Then Exit For
@@ -43,7 +44,18 @@ Public Class Form4
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Update_Programs()
+        Dim programs As New List(Of GlobalVariables.Wprogramm)(Wprograms)
+        Dim groups() As GlobalVariables.Gpar = CType(Grouppar.Clone(), GlobalVariables.Gpar())
+        Try
+            Update_Programs()
+        Catch ex As Exception
+            ' A cell that is no number or time leaves the programs as they were and the grids open.
+            Wprograms.Clear()
+            Wprograms.AddRange(programs)
+            groups.CopyTo(Grouppar, 0)
+            MessageBox.Show(ex.Message)
+            Return
+        End Try
         SaveRFS = True
         Me.Close()
     End Sub

@@ -52,8 +52,8 @@ Public Class formT
             If row.IsNewRow Then Return
             ' Node is read-only for non-technicians, so their grid value is not written back.
             If GlobalVariables.Technician Then GlobalVariables.vanepar(RowNumber).Vnode = CShort(row.Cells(1).Value)
-            ' Non-numeric text or values beyond the Short range throw here, leaving earlier rows
-            ' already stored.
+            ' Non-numeric text or values beyond the Short range throw here; Button1_Click then
+            ' puts the earlier rows back.
             GlobalVariables.vanepar(RowNumber).Minflow = CShort(row.Cells(2).Value)
             GlobalVariables.vanepar(RowNumber).Maxflow = CShort(row.Cells(3).Value)
             GlobalVariables.vanepar(RowNumber).PpLit = CShort(row.Cells(4).Value)
@@ -69,7 +69,15 @@ Public Class formT
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Update_Vanes()
+        Dim stored() As GlobalVariables.vpar = CType(GlobalVariables.vanepar.Clone(), GlobalVariables.vpar())
+        Try
+            Update_Vanes()
+        Catch ex As Exception
+            ' A cell that is no number leaves every vane as it was and the grid open.
+            stored.CopyTo(GlobalVariables.vanepar, 0)
+            MessageBox.Show(ex.Message)
+            Return
+        End Try
         GlobalVariables.SaveRFS = True
         Me.Close()
     End Sub

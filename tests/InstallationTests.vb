@@ -16,6 +16,21 @@ Public Class InstallationTests
             Assert.Equal(15S, GlobalVariables.vanepar(1).Minflow)
             Assert.Equal(21S, GlobalVariables.vanepar(1).Vnode)
             Assert.Contains("Vane = V=001 X=0060 Y=0150 N=021 I=015", File.ReadAllText(s.Here("Waternet.ini")))
+
+            ' A cell that is no number changes no vane and leaves the grid open.
+            Dim stillOpen As Boolean
+            s.Answer(Sub(f)
+                         Dim grid = DirectCast(f, formT).DGV_Vanes
+                         grid.Rows(0).Cells(2).Value = "20"
+                         grid.Rows(1).Cells(2).Value = "x"
+                         s.Answer(Sub(box) Application.OpenForms(Application.OpenForms.Count - 1).Close())
+                         DirectCast(f, formT).Button1.PerformClick()
+                         stillOpen = f.Visible
+                         DirectCast(f, formT).Button2.PerformClick()
+                     End Sub)
+            s.Form.Set_Nodes_Vanes_MenuItem.PerformClick()
+            Assert.True(stillOpen)
+            Assert.Equal(15S, GlobalVariables.vanepar(1).Minflow)
         End Using
     End Sub
 
@@ -33,6 +48,7 @@ Public Class InstallationTests
                              End Sub)
                     s.Form.Set_Com_Port.PerformClick()
                     Assert.Equal("/dev/ttyACM1", s.Form.SerialPort1.PortName)
+                    Assert.Equal("/dev/ttyACM1", GlobalVariables.Porta)
                     Assert.True(s.Form.SerialPort1.IsOpen)
                 Next
             End Using

@@ -22,6 +22,20 @@ Public Class ProgramTests
             Assert.Contains("Group = 002 M=001 P=000 S=3=04:00", saved)
             s.Form.List_per_Hour.PerformClick()
             Assert.Contains("  2 | 1 |   3 |  1 |  1 |  07:30:06 | 00:04:00 |  07:34:06", s.Form.Programm_RichTextBox.Text)
+
+            ' A cell that is no number keeps the programs and leaves the editor open.
+            Dim stillOpen As Boolean
+            s.Answer(Sub(f)
+                         Dim editor = DirectCast(f, Form4)
+                         editor.DGV_Programs.Rows(0).Cells(3).Value = "x"
+                         s.Answer(Sub(box) Application.OpenForms(Application.OpenForms.Count - 1).Close())
+                         editor.Button1.PerformClick()
+                         stillOpen = f.Visible
+                         editor.Button2.PerformClick()
+                     End Sub)
+            s.Form.ΣΥΝΤΑΞΗΠΡΟΓΡΑΜΜΑΤΟΣToolStripMenuItem.PerformClick()
+            Assert.True(stillOpen)
+            Assert.Equal(2, GlobalVariables.Wprograms.Count)
         End Using
     End Sub
 
