@@ -717,7 +717,7 @@ Partial Public Class Form1
         action = stsp + 6
         ' Up to 6 programs of 3 bytes each follow the 8-byte header, which fills the 26 bytes
         ' sent. Bit 7 of the start index marks the packet that reaches the last program.
-        If action > subsize Then
+        If action >= subsize Then
             action = subsize
             i = stsp + 128
         Else

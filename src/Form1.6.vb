@@ -426,23 +426,26 @@ LB4:
                             Dim kase As Int32
                             Dim daa As Byte
                             Dim Nextstring As Byte
+                            Dim Vnext As String
                             ' Each vane has 3 bytes from index 12: next time low/high in 2-second
                             ' units, then a day count.
                             kase = RxbuffLH(12 + i * 3) * 2
                             daa = RXbuff(14 + i * 3)
                             vanepar(V).Next_time = kase
                             vanepar(V).Next_day = daa
-                            message = daa.ToString.PadLeft(2) & "+ " & TimeSpan.FromSeconds(kase).ToString.PadLeft(10)
-                            Nextstring = message.Length
+                            Vnext = daa.ToString.PadLeft(2) & "+ " & TimeSpan.FromSeconds(kase).ToString.PadLeft(10)
+                            Nextstring = Vnext.Length
 
                             ' Once the time reaches a day, TimeSpan prints "d.hh:mm:ss". For 90000
                             ' s this gives "1.01:00:00", shown as "1 01:00:00".
-                            message = message.Replace(".", " ")
+                            Vnext = Vnext.Replace(".", " ")
                             ' A day value of 99 means no next run is scheduled.
-                            If daa = 99 Then message = "--- --:--"
-                            vanepar(V).Next_descr = message
+                            If daa = 99 Then Vnext = "--- --:--"
+                            vanepar(V).Next_descr = Vnext
 
-                            If VNxt(V) IsNot Nothing Then VNxt(V).Text = message
+                            If VNxt(V) IsNot Nothing Then VNxt(V).Text = Vnext
+                            ' The node line is followed by one line for each of its vanes.
+                            message = message & Vnext & vbCrLf
                         Next
 
                         If List_next_Vane.Checked = True Or Test_Mode_CheckBox.Checked = True Then
@@ -672,7 +675,7 @@ AA1:
         Dim Thms As Byte
         Dim Tmss As Byte
         Dim Thisday As Int32
-        Dim wt As Byte
+        Dim wt As Int32
         Dim i As Int16
 
         Thisday = Microsoft.VisualBasic.DateAndTime.Day(Now)

@@ -86,8 +86,10 @@ Public Class MenuTests
     <Fact>
     Public Sub Update_NEXT_broadcasts_the_time_with_NEXTRFS()
         Using s As New Site()
+            ' A pre-open of 300 s goes out as 150 two-second units.
+            s.Form.Pre_open.Text = "300"
             s.Form.ΕΝΗΜΕΡΩΣΗNEXTToolStripMenuItem.PerformClick()
-            Assert.True(s.PumpUntil(9000, Function() s.Frames(2, 24, &HFF, &HFE, 0, 1).Any(Function(f) f(14) = 8)))
+            Assert.True(s.PumpUntil(9000, Function() s.Frames(2, 24, &HFF, &HFE, 0, 1).Any(Function(f) f(14) = 8 AndAlso f(16) = 150)))
         End Using
     End Sub
 

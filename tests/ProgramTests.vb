@@ -107,5 +107,15 @@ Public Class ProgramTests
             Assert.True(s.PumpUntil(20000, Function() CByte(s.Field("Send_mode")) = 0))
             Assert.False(s.Form.Send_progarm_panel.Visible)
         End Using
+
+        ' Six programs fill the first packet exactly, so it is marked as the last (bit 7).
+        Dim six = String.Concat(Enumerable.Range(1, 6).Select(Function(p) "Prog = " & p & "  G 1  T 0" & p & ":00  D 100  E 1  W 1    " & vbCrLf))
+        Using s As New Site(prg:=six & "Group = 001 M=001 P=100 S=1=10:00" & vbCrLf)
+            s.Send(80, 2, 0, 3)
+            Assert.True(s.PumpUntil(2000, Function() CType(s.Field("Node_ComTimeout"), Short())(3) > 0))
+            s.Form.ΑΠΟΣΤΟΛΗΠΟΣΟΣΤΩΝΔΙΑΡΚΕΙΑΣToolStripMenuItem.PerformClick()
+            Assert.True(s.PumpUntil(12000, Function() s.Frames(3, 24, 0, 3, 1).Count > 0))
+            Assert.Equal(128, CInt(s.Frames(3, 24, 0, 3, 1)(0)(5)))
+        End Using
     End Sub
 End Class
