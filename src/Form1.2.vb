@@ -149,6 +149,8 @@ Partial Public Class Form1
 
 
         Dim P As Point = PictureBox1.Location
+        ' A single packed value gives X = P.X + P.Y + 3 and Y = 0: the legend sits in the menu
+        ' row, right of the "?" button.
         ColorPanel.Location = New Point(P.X + P.Y + 3)
         P.X += 20
         P.Y += 10
@@ -680,6 +682,8 @@ Partial Public Class Form1
                 End If
             End If
         Next
+        linePen.Dispose()
+        g.Dispose()
 
     End Sub
     Private Sub Draw_node_Lines()
@@ -752,6 +756,10 @@ Partial Public Class Form1
                 End If
             End If
         Next
+        linePen.Dispose()
+        capCustom.Dispose()
+        pth.Dispose()
+        g.Dispose()
         ' The colour legend is shown only if at least one link was drawn.
         If hncnt = 0 Then
             ColorPanel.Visible = False
@@ -767,8 +775,9 @@ Partial Public Class Form1
         If Vfile.ShowDialog = Windows.Forms.DialogResult.OK Then
             If Vfile.FileName <> "" Then
                 GlobalVariables.picturefile = Vfile.FileName
-                V = New Bitmap(Vfile.FileName)
-
+                ' Read from a copy in memory, so the file is not kept locked.
+                V = New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(Vfile.FileName)))
+                If PictureBox1.BackgroundImage IsNot Nothing Then PictureBox1.BackgroundImage.Dispose()
                 PictureBox1.BackgroundImage = V
             End If
             If Vfile.FileName <> "" Then
@@ -786,7 +795,8 @@ Partial Public Class Form1
 
         If GlobalVariables.picturefile IsNot Nothing Then
             Try
-                Vbit = New Bitmap(GlobalVariables.picturefile)
+                Vbit = New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(GlobalVariables.picturefile)))
+                If PictureBox1.BackgroundImage IsNot Nothing Then PictureBox1.BackgroundImage.Dispose()
                 PictureBox1.BackgroundImage = Vbit
             Catch ex As Exception
             End Try

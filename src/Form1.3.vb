@@ -248,7 +248,7 @@ Partial Public Class Form1
 
         For vane As Integer = 1 To 90
             Dim entries As Byte = 0
-            For i = 0 To Exelist_Size
+            For i = 0 To Exelist_Size - 1
                 If vane = Exelist_vane(i) Then
                     entries = entries + 1
                     sampling_step = TimeSpan.FromSeconds(Exelist_time(i))

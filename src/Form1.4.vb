@@ -640,6 +640,7 @@ L3:
 
 
         Catch Ex As Exception
+            FileClose(1)
             MessageBox.Show("Loadprogram " & Ex.Message)
 
         End Try

@@ -311,6 +311,7 @@ Partial Public Class Form1
             FileClose(1)
 
         Catch ex As Exception
+            FileClose(1)
             MessageBox.Show(ex.Message)
         End Try
 
