@@ -1,6 +1,57 @@
 Partial Class Form1
     Inherits System.Windows.Forms.Form
 
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents FILEToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SetupToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Set_Com_Port As ToolStripMenuItem
+    Friend WithEvents LoadImageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Set_Nodes_Vanes_MenuItem As ToolStripMenuItem
+    Friend WithEvents Show_nodes As CheckBox
+    Friend WithEvents Show_net As CheckBox
+    Friend WithEvents Show_vanes As CheckBox
+    Friend WithEvents ΣΥΝΤΑΞΗΠΡΟΓΡΑΜΜΑΤΟΣToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ΕΜΦΑΝΙΣΗΕΚΤΕΛΕΣΙΜΟΥToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Test_Panel_RichTextBox As RichTextBox
+    Friend WithEvents SerialPort1 As IO.Ports.SerialPort
+    Friend WithEvents Test_Panel As Panel
+    Friend WithEvents Close_test_panel_Button As Button
+    Friend WithEvents Clear_button As Button
+    Friend WithEvents RichTextBox2 As RichTextBox
+    Friend WithEvents Net_test_MenuItem As ToolStripMenuItem
+    Friend WithEvents Start_Check_net As Button
+    Friend WithEvents Net_Panel As Panel
+    Friend WithEvents Normal_Panel As Panel
+    Friend WithEvents NetExitButton As Button
+    Friend WithEvents TEST1 As Button
+    Friend WithEvents Programm_RichTextBox As RichTextBox
+    Friend WithEvents TEST2 As Button
+    Friend WithEvents TEST3 As Button
+    Friend WithEvents Destination As TextBox
+    Friend WithEvents Timer2 As Timer
+    Friend WithEvents Stop_Check_net As Button
+    Friend WithEvents Send_programm_MenuItem As ToolStripMenuItem
+    Friend WithEvents Send_progarm_panel As Panel
+    Friend WithEvents Send_exit_Button As Button
+    Friend WithEvents ΑΡΧΕΙΟToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ΣΩΣΙΜΟToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ΦΟΡΤΩΜΑToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Show_info As CheckBox
+    Friend WithEvents Show_Lines As CheckBox
+    Friend WithEvents Settings_panel As Panel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents NDR_value As TextBox
+    Friend WithEvents ALR_label As Label
+    Friend WithEvents VDR_value As TextBox
+    Friend WithEvents Settings_panel_exit As Button
+    Friend WithEvents ΑΠΟΣΤΟΛΗΠΟΣΟΣΤΩΝΔΙΑΡΚΕΙΑΣToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents SettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ΡΥΘΜΙΣΕΙΣToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
     Friend WithEvents Parameter_Panel As System.Windows.Forms.Panel
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Global_percent As System.Windows.Forms.TextBox
