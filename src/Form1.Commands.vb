@@ -245,8 +245,7 @@ L3:
         Net_Panel.Visible = False
         Set_Hum_Sensor.CheckState = CheckState.Unchecked
         Refreshnet()
-        Dim len As Int16
-        len = str2buffer("0A 04 ff ff 20 00")
+        str2buffer("0A 04 ff ff 20 00")
         Send_TXbuf_RFS = 6
 
     End Sub
@@ -254,10 +253,9 @@ L3:
         RichTextBox2.Text = ""
     End Sub
     Private Sub Start_Check_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Start_Check_net.Click
-        Dim len As Int16
         ' The last byte is 01 to start the network check and 00 to stop it. NetExitButton_Click
         ' sends the same stop frame.
-        len = str2buffer("0A 04 ff ff 20 01")
+        str2buffer("0A 04 ff ff 20 01")
         Send_TXbuf_RFS = 6
     End Sub
     Private Sub Clear_net_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Clear_net.Click
@@ -276,8 +274,7 @@ L3:
     End Sub
 
     Private Sub Stop_Check_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Stop_Check_net.Click
-        Dim len As Int16
-        len = str2buffer("0A 04 ff ff 20 00")
+        str2buffer("0A 04 ff ff 20 00")
         Send_TXbuf_RFS = 6
     End Sub
     Private Sub Button_clear(ByVal sender As Object, ByVal e As System.EventArgs) Handles Clear_button.Click
@@ -288,7 +285,6 @@ L3:
     ''' gives 6 bytes. A non-hex pair throws FormatException, which is not caught here.
     ''' </summary>
     Function str2buffer(ByVal Hexstr As String) As Int16
-        Hexstr = Replace(Hexstr, " ", "")
         Hexstr = Replace(Hexstr, " ", "")
 
         ' An odd digit count is padded with a leading zero, so "ABC" becomes 0A BC.
@@ -321,7 +317,7 @@ L3:
         If SerialPort_Error = 0 Then
 
             Try
-                SerialPort1.Write(TXbuff, 0, CInt(length))
+                SerialPort1.Write(TXbuff, 0, length)
 
             Catch ex As Exception
                 SerialPort_Error = 1
@@ -347,7 +343,7 @@ L3:
         If SerialPort_Error = 0 Then
 
             Try
-                SerialPort1.Write(TXbuff2, 0, CInt(length))
+                SerialPort1.Write(TXbuff2, 0, length)
 
             Catch ex As Exception
                 SerialPort_Error = 1
@@ -452,7 +448,6 @@ L3:
         PictureBox1.Focus()
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             xpos1 = e.X
-            xpos1 = e.X
             Debug.WriteLine(e.Button)
 
             ' Requires a selection in usednn and location adjust switched on. usedtype 1 moves a
@@ -471,7 +466,6 @@ L3:
                     Loc.X = e.X - 12
                     Loc.Y = e.Y - 12
                     Vane(usednn).BackColor = Color.Lime
-                    Vane(usednn).Location = Loc
                     Vane(usednn).Location = Loc
                 End If
                 ' Clearing the selection means the next click moves nothing until another item is
@@ -538,7 +532,7 @@ L3:
                     sgroup = "Group = " + Format(i, "000")
                     sgroup = sgroup + " M=" + Format(Grouppar(i).Multi, "000")
                     sgroup = sgroup + " P=" + Format(Grouppar(i).Vperc, "000")
-                    sgroup = sgroup + " S=" + CStr(Grouppar(i).Vstring)
+                    sgroup = sgroup + " S=" + Grouppar(i).Vstring
                     outFile.Write(sgroup & vbCrLf)
                 End If
             Next
@@ -624,13 +618,12 @@ L3:
                         Grouppar(y).Multi = Integer.Parse(progstr.Substring(progstr.IndexOf("M") + 2, 3))
 
 
-                        Dim pos1 As String = CStr(progstr.IndexOf("S") + 2)
                         ppos = progstr.IndexOf("P")
                         If ppos > 0 Then Grouppar(y).Vperc = Integer.Parse(progstr.Substring(ppos + 2, 3))
-                        pos1 = CStr(progstr.IndexOf("S") + 2)
+                        Dim pos1 As Integer = progstr.IndexOf("S") + 2
 
 
-                        Grouppar(y).Vstring = progstr.Substring(CInt(pos1), lens - CDbl(pos1))
+                        Grouppar(y).Vstring = progstr.Substring(pos1, lens - pos1)
                     End If
                 End If
             Loop

@@ -425,7 +425,7 @@ Partial Public Class Form1
             Ninfo(n).Name = "Ninfo" & CStr(n)
             Ninfo(n).Size = New System.Drawing.Size(29, 13)
             Ninfo(n).TabIndex = 13
-            Ninfo(n).Text = CStr(0)
+            Ninfo(n).Text = "0"
             Ninfo(n).TextAlign = System.Drawing.ContentAlignment.MiddleRight
             PictureBox1.Controls.Add(Ninfo(n))
             Ninfo(n).Visible = True
@@ -453,7 +453,6 @@ Partial Public Class Form1
 
         Vane(n).TabIndex = 1
         Vane(n).Size = New System.Drawing.Size(24, 24)
-        Vane(n).Name = "Vane" & CStr(n)
         Vane(n).Name = CStr(n)
         Vane(n).Text = CStr(n)
         ' The master valve shows "MV" rather than its number. Vane_Click maps that text back to
@@ -473,7 +472,7 @@ Partial Public Class Form1
         Vlit(n).Name = "Vlit" & CStr(n)
         Vlit(n).Size = New System.Drawing.Size(34, 13)
         Vlit(n).TabIndex = 13
-        Vlit(n).Text = CStr(0)
+        Vlit(n).Text = "0"
         Vlit(n).TextAlign = System.Drawing.ContentAlignment.MiddleRight
         PictureBox1.Controls.Add(Vlit(n))
 
@@ -483,7 +482,7 @@ Partial Public Class Form1
         VDur(n).Name = "VDur" & CStr(n)
         VDur(n).Size = New System.Drawing.Size(34, 13)
         VDur(n).TabIndex = 13
-        VDur(n).Text = CStr(0)
+        VDur(n).Text = "0"
         VDur(n).TextAlign = System.Drawing.ContentAlignment.MiddleRight
         PictureBox1.Controls.Add(VDur(n))
 
@@ -501,8 +500,7 @@ Partial Public Class Form1
 
 #Region "Node handling"
     Private Sub Node_Click(sender As Object, e As System.Windows.Forms.MouseEventArgs)        'MouseEventArgs is not easy at all
-        Saveopt = sender.text
-        usednn = CInt(Saveopt)
+        usednn = CInt(sender.text)
         Dim cord As Point
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ' A right-click only sets Node_Rtcrfs. Moving, humidity setting and link toggling
@@ -562,7 +560,6 @@ Partial Public Class Form1
         If X = "MV" Then
             X = Masterno
         End If
-        usednn = CInt(X)
         If sender.text = "MV" Then
             usednn = Masterno   '  7/12/2018 
         Else

@@ -29,11 +29,9 @@ Partial Public Class Form1
         Dim info As String
         Dim i As Short
 
-        pathFile = inifile
-
         Try
             ' StreamWriter replaces any file already at this path.
-            Dim file As New System.IO.StreamWriter(pathFile)
+            Dim file As New System.IO.StreamWriter(inifile)
 
             file.Write("Porta = " & Porta & vbCrLf)
             file.Write("Baudrate = " & CStr(Baudrate) & vbCrLf)

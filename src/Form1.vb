@@ -43,10 +43,6 @@ Partial Public Class Form1
     'LOCALS
     Private Vanename As String 'NAME OF VANE AT PROGRAMINING SECTION
 
-    ''' <summary>
-    ''' Saveopt is String as well as pathFile, because the As clause applies to both names.
-    ''' </summary>
-    Private Saveopt, pathFile As String
     Private LogFile As String
     Private Data As Byte
     Private message As String 'internal copy of buffer

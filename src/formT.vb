@@ -39,7 +39,6 @@ Public Class formT
 
     Private Sub Update_Vanes()
 
-        Dim tempvanepar As New GlobalVariables.Wprogramm
         ' Grid row 0 holds vane 1, matching the load loop, so vanepar index starts at 1.
         Dim RowNumber As Integer = 1
 
