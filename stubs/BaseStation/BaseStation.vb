@@ -1,6 +1,6 @@
 ' Stand-in for the base station (node 1) on the serial line and the radio nodes behind it, each
 ' with four vanes; this machine has no such device. It answers from what WaterNet sends, in the
-' frames Form1.Timers.vb reads (shared/NOTES.md sums them up):
+' frames Form1.Timers.vb reads:
 '   BaseStation.exe PORT NODE [NODE ...]     e.g. mono BaseStation.exe /tmp/waternet-base 2 3
 ' PORT is the base end of stubs/line.sh; Mono's SerialPort needs stubs/preload.so preloaded.
 Imports System.IO.Ports
