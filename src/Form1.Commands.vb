@@ -33,7 +33,7 @@ Partial Public Class Form1
     ''' So Minflow and Maxflow carry 10 bits and PpLit 12; higher bits are dropped.
     ''' </summary>
     Private Sub Vane_par_to_txbuf(ByVal vaneNo As Byte, ByVal pos As Byte)
-        Dim Ival, Ival1 As Int16
+        Dim Ival, highbits As Int16
 
         ' Assigning Ch_Delay / 2.0 to Int16 rounds half to even, so 5 gives 2 and 7 gives 4. Only
         ' the low byte is sent, so halved values above 255 wrap.
@@ -45,20 +45,20 @@ Partial Public Class Form1
         TXbuff(pos + 1) = Ival And &HFF
         ' Dividing by &H100 moves bits 8-9 down to bits 0-1. The division yields a Double, but the
         ' masked value is always a multiple of &H100, so it is exact.
-        Ival1 = (Ival And &H300) / &H100
+        highbits = (Ival And &H300) / &H100
         Ival = vanepar(vaneNo).Maxflow
         ' A Maxflow of 0 is sent as 500. For example, 500 = &H1F4 gives &HF4 at pos+2 and adds 4
         ' to the high-bits byte.
         If Ival = 0 Then Ival = 500
         TXbuff(pos + 2) = Ival And &HFF
         ' Dividing by &H40 moves bits 8-9 up to bits 2-3.
-        Ival1 = Ival1 + (Ival And &H300) / &H40
+        highbits = highbits + (Ival And &H300) / &H40
         Ival = vanepar(vaneNo).PpLit 'PpLit
         TXbuff(pos + 3) = Ival And &HFF
         ' Dividing by &H10 moves PpLit bits 8-11 into bits 4-7. For example, PpLit &H3E8 adds
         ' &H30.
-        Ival1 = Ival1 + (Ival And &HF00) / &H10
-        TXbuff(pos + 0) = CByte(Ival1)
+        highbits = highbits + (Ival And &HF00) / &H10
+        TXbuff(pos + 0) = CByte(highbits)
     End Sub
     Private Sub Send_exit_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Send_exit_Button.Click
         Send_exit()
@@ -158,8 +158,8 @@ L3:
 
     End Sub
     Private Sub Turn_on_Vane(ByVal Vn As Int16, ByVal D As Int16)
-        Dim Cn As Byte
-        Dim Vn1 As Byte
+        Dim node As Byte
+        Dim slot As Byte
 
         Dim bufIdx As Integer
         For bufIdx = 0 To 30
@@ -169,21 +169,21 @@ L3:
         ' D is halved with round-half-to-even, then sent low byte first. For example, D = 600
         ' gives 300, so byte 8 is &H2C and byte 9 is 1.
         D = D / 2.0
-        Cn = vanepar(Vn).Vnode \ 10
-        ' Vn1 is the units digit of Vnode.
-        Vn1 = vanepar(Vn).Vnode Mod 10
+        node = vanepar(Vn).Vnode \ 10
+        ' slot is the units digit of Vnode.
+        slot = vanepar(Vn).Vnode Mod 10
 
 
         TXbuff(0) = 3         'CMD_SEND_VANE
         TXbuff(1) = 24      'TXbuf_len
         TXbuff(2) = 0        'TX or RX
-        TXbuff(3) = Cn        'node
+        TXbuff(3) = node        'node
         TXbuff(4) = 2        'PROGRAM
         TXbuff(5) = 3        'STEP
         ' Byte 6 selects the action. Turn_on_Vane uses 2 and Turn_off_Vane uses 3; the rest of the
         ' header is the same.
         TXbuff(6) = 2
-        TXbuff(7) = Vn1      'VANE
+        TXbuff(7) = slot      'VANE
         TXbuff(8) = D And 255       'delay
         TXbuff(9) = (D And &HFF00) / 256 'delay
 
@@ -192,22 +192,22 @@ L3:
         Send_TXbuf_RFS = 26
     End Sub
     Private Sub Turn_off_Vane(ByVal Vn As Int16)
-        Dim Cn As Byte
-        Dim Vn1 As Byte
+        Dim node As Byte
+        Dim slot As Byte
         Dim bufIdx As Integer
         For bufIdx = 0 To 30
             TXbuff(bufIdx) = 0
         Next
-        Cn = vanepar(Vn).Vnode \ 10
-        Vn1 = vanepar(Vn).Vnode Mod 10
+        node = vanepar(Vn).Vnode \ 10
+        slot = vanepar(Vn).Vnode Mod 10
         TXbuff(0) = 3         'CMD_SEND_VANE
         TXbuff(1) = 24      'TXbuf_len
         TXbuff(2) = 0        'TX or RX
-        TXbuff(3) = Cn        'node
+        TXbuff(3) = node        'node
         TXbuff(4) = 2        'PROGRAM
         TXbuff(5) = 3        'STEP
         TXbuff(6) = 3
-        TXbuff(7) = Vn1      'VANE
+        TXbuff(7) = slot      'VANE
 
         Send_TXbuf_RFS = 26
     End Sub
@@ -548,7 +548,7 @@ L3:
     Private Sub Loadprogram(ByVal path As String)  ' load from dbm
         Dim progstr As String
         Dim Wprogramm1 As Wprogramm
-        Dim xxxx, ppp, ggg, ttt, ddd, eee, www As String
+        Dim key, ppp, ggg, ttt, ddd, eee, www As String
 
         Dim pos As Int32
         Dim lens As Integer
@@ -577,9 +577,9 @@ L3:
                 lens = progstr.Length
                 If pos > 1 Then
 
-                    xxxx = progstr.Substring(0, pos - 1)
+                    key = progstr.Substring(0, pos - 1)
                     lens = progstr.Length
-                    If xxxx = "Prog" Then
+                    If key = "Prog" Then
 
                         ' Fields are read at fixed offsets, so these widths must match
                         ' Saveprogram. Prog numbers of three or more digits lose their tail.
@@ -609,7 +609,7 @@ L3:
                         Wprogramm1.Day = Integer.Parse(www)
                         Wprograms.Add(Wprogramm1)
 
-                    ElseIf xxxx = "Group" Then
+                    ElseIf key = "Group" Then
 
                         ' Group lines look like "Group = 005 M=001 P=050 S=...". Each field is 3
                         ' digits after the letter and "=". S takes everything to the end of the

@@ -308,11 +308,11 @@ Partial Public Class Form1
         Dim N As Short
         Dim k As Short
         Dim p As Short
-        Dim vaneno As Short
+        Dim node_p As Short
         Dim nd As Short
 
         ' New node boxes start at p = 2, so they fan out diagonally from (10,10) in 5 px steps.
-        vaneno = 2
+        node_p = 2
         ' Node 1 always gets a box, even if no vane names it. It is drawn blue and gets no Ninfo
         ' label.
         If node_Box(1) Is Nothing Then
@@ -328,8 +328,8 @@ Partial Public Class Form1
             ' 0 and out-of-range nodes get no box and no vane marker.
             If N > 0 And N < Maxnodes Then
                 If node_Box(N) Is Nothing Then
-                    Add_new_node_Box(N, vaneno)
-                    vaneno += 1
+                    Add_new_node_Box(N, node_p)
+                    node_p += 1
                 End If
 
                 If Show_nodes.Checked Then
@@ -627,25 +627,25 @@ Partial Public Class Form1
         Dim vn As Short
         Dim nd As Short
         Dim Vnod As Short
-        Dim g As Short
+        Dim node As Short
 
 
         ' Only slots 1 to 4 are cleared. Slots 0 and 5 to 9 keep earlier values.
-        For nd = 1 To Maxnodes
-            Node_vane(nd, 1) = 0
-            Node_vane(nd, 2) = 0
-            Node_vane(nd, 3) = 0
-            Node_vane(nd, 4) = 0
+        For node = 1 To Maxnodes
+            Node_vane(node, 1) = 0
+            Node_vane(node, 2) = 0
+            Node_vane(node, 3) = 0
+            Node_vane(node, 4) = 0
         Next
 
         For vn = 1 To GlobalVariables.Vane_no - 1
 
             Vnod = GlobalVariables.vanepar(vn).Vnode             ' assume 1-91, ie 1-(9) Vanes and Node state at position 1 i.e N7
             nd = Vnod Mod 10
-            g = Vnod \ 10
+            node = Vnod \ 10
             ' For example, Vnode 23 stores vn in Node_vane(2,3). If a later vane has the same node
             ' and slot, it overwrites the earlier one.
-            Node_vane(g, nd) = vn
+            Node_vane(node, nd) = vn
         Next
     End Sub
 
@@ -687,8 +687,8 @@ Partial Public Class Form1
         Dim ic As Byte
         Dim x As Byte
         Dim y As Byte
-        Dim y2 As Byte
-        Dim hncnt As Byte
+        Dim rssi As Byte
+        Dim links As Byte
         g = PictureBox1.CreateGraphics()
         g.SmoothingMode = SmoothingMode.AntiAlias
         Dim pth = New GraphicsPath()
@@ -699,7 +699,7 @@ Partial Public Class Form1
         Dim capCustom = New CustomLineCap(Nothing, pth)
         Dim linePen = New Pen(Color.White, 2)           ' κανει ότι θελει
         linePen.CustomEndCap = capCustom
-        hncnt = 0
+        links = 0
         For x = 1 To Maxnodes
             ' A node's links are drawn when its Node_show flag is 1, or for every node when
             ' Show_net is checked.
@@ -719,12 +719,12 @@ Partial Public Class Form1
                                 p2 = node_Box(y).Location
                                 p2.X = p2.X + 25
                                 p2.Y = p2.Y + 25
-                                y2 = Node_rs(x, ic)
+                                rssi = Node_rs(x, ic)
 
                                 ' The link colour goes by Node_rs in bands of ten above 30. A
                                 ' value over 120 matches no case, so the line keeps the previous
                                 ' link's colour, or white for the first link.
-                                Select Case y2
+                                Select Case rssi
                                     Case 0 To 30
                                         linePen.Color = Color.Cyan
                                     Case 31 To 40
@@ -746,7 +746,7 @@ Partial Public Class Form1
                                 End Select
 
                                 g.DrawLine(linePen, p1, p2)
-                                hncnt = 1
+                                links = 1
                             End If
                         End If
                     Next
@@ -758,7 +758,7 @@ Partial Public Class Form1
         pth.Dispose()
         g.Dispose()
         ' The colour legend is shown only if at least one link was drawn.
-        If hncnt = 0 Then
+        If links = 0 Then
             ColorPanel.Visible = False
         Else
             ColorPanel.Visible = True

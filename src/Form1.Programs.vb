@@ -70,18 +70,19 @@ Partial Public Class Form1
         'and duration in seconds 
         Dim node, vane, exestep As Short
         Dim n, x, waitstep, exetime As Integer
-        Dim tempstr, Sminstr As String
+        Dim Sminstr As String
+        Dim multi As Short
         Dim Sminlong As Long
         Dim Exetimes(6) As Long
         Dim Every, Day As Byte
-        Dim tempint As Integer
+        Dim global_perc As Integer
 
         'make the exectution list 
         For exestep = 0 To 200
             Exelist_dur(exestep) = 0
         Next
         ' A non-numeric global percent counts as 100 and a non-numeric wait as 0.
-        If Not Integer.TryParse(Global_percent.Text, tempint) Then tempint = 100
+        If Not Integer.TryParse(Global_percent.Text, global_perc) Then global_perc = 100
         If Not Integer.TryParse(Wait_time.Text, waitstep) Then waitstep = 0
 
         exestep = 0
@@ -95,10 +96,10 @@ Partial Public Class Form1
                 Day = Wprograms(v).Day
                 'Always fist sub-progarm of the group has the same execution times
                 Vstring_To_array(Grouppar(node).Vstring)
-                tempstr = Grouppar(node).Multi
-                If tempstr = 0 Then tempstr = 1
-                If tempstr > 4 Then tempstr = 4
-                For n = 0 To tempstr
+                multi = Grouppar(node).Multi
+                If multi = 0 Then multi = 1
+                If multi > 4 Then multi = 4
+                For n = 0 To multi
                     Exetimes(n) = Sminlong
                 Next
                 For j = 0 To valuesize Step 2
@@ -107,14 +108,14 @@ Partial Public Class Form1
                     If Percent_method_CheckBox.Checked Then
                         ' Durations are scaled only with the percent method. For example, 600 s at
                         ' 80 % global and 50 % program gives 600 * 80 * 50 / 10000 = 240 s.
-                        exetime = exetime * tempint * Pperc / 10000
+                        exetime = exetime * global_perc * Pperc / 10000
                     End If
                     ' Runs of 20 s or less are left out of the list.
                     If exetime > 20 Then
                         x = 0
-                        ' Tempstr gives 1-4 parallel channels, and each vane goes to the channel
+                        ' multi gives 1-4 parallel channels, and each vane goes to the channel
                         ' that frees up earliest.
-                        For n = 1 To CInt(tempstr - 1)
+                        For n = 1 To multi - 1
                             If Exetimes(x) > Exetimes(n) Then x = n
                         Next
                         ' Each start waits waitstep after its channel frees, and the channel stays
@@ -126,7 +127,7 @@ Partial Public Class Form1
                         Exelist_vane(exestep) = vane
                         Exelist_dur(exestep) = exetime
                         Exelist_Group(exestep) = node
-                        Exelist_Mult(exestep) = tempstr
+                        Exelist_Mult(exestep) = multi
                         Exelist_Every(exestep) = Every
                         Exelist_Day(exestep) = Day
                         exestep = exestep + 1
@@ -243,16 +244,16 @@ Partial Public Class Form1
         Programm_RichTextBox.AppendText("ΒΑΝΑ   ΒΗΜΑ  ΑΡΧΗ     ΔΙΑΡΚΕΙΑ " + vbNewLine)
 
         Programm_RichTextBox.AppendText("--------------------------------------" + vbNewLine)
-        Dim sampling_step As TimeSpan
-        Dim time As TimeSpan
+        Dim start As TimeSpan
+        Dim duration As TimeSpan
 
         For vane As Integer = 1 To 90
             Dim entries As Byte = 0
             For i = 0 To Exelist_Size - 1
                 If vane = Exelist_vane(i) Then
                     entries = entries + 1
-                    sampling_step = TimeSpan.FromSeconds(Exelist_time(i))
-                    time = TimeSpan.FromSeconds(Exelist_dur(i))
+                    start = TimeSpan.FromSeconds(Exelist_time(i))
+                    duration = TimeSpan.FromSeconds(Exelist_dur(i))
                     If entries = 1 Then
                         If Masterno = vane Then
                             Vanename = "   MV"
@@ -264,7 +265,7 @@ Partial Public Class Form1
                     Else
                         Programm_RichTextBox.AppendText("     ")
                     End If
-                    Programm_RichTextBox.AppendText(entries.ToString.PadLeft(4) + sampling_step.ToString.PadLeft(11) + time.ToString.PadLeft(11) + vbNewLine)
+                    Programm_RichTextBox.AppendText(entries.ToString.PadLeft(4) + start.ToString.PadLeft(11) + duration.ToString.PadLeft(11) + vbNewLine)
 
                 End If
             Next i
@@ -275,8 +276,8 @@ Partial Public Class Form1
 
     Public Sub view_list_per_Node()
 
-        Dim sampling_step As TimeSpan
-        Dim time As TimeSpan
+        Dim start As TimeSpan
+        Dim duration As TimeSpan
         Dim vaneno, node As Short
         Dim cnt, steps As Byte
 
@@ -304,14 +305,14 @@ Partial Public Class Form1
                     Vanename = vaneno.ToString.PadLeft(6)
                 End If
 
-                time = TimeSpan.FromSeconds(Node_Prg_dur(node, cnt))
-                sampling_step = TimeSpan.FromSeconds(Node_Prg_time(node, cnt))
+                duration = TimeSpan.FromSeconds(Node_Prg_dur(node, cnt))
+                start = TimeSpan.FromSeconds(Node_Prg_time(node, cnt))
                 If cnt = 0 Then
                     Programm_RichTextBox.AppendText(node.ToString.PadLeft(5))
                 Else
                     Programm_RichTextBox.AppendText("     ")
                 End If
-                Programm_RichTextBox.AppendText((cnt + 1).ToString.PadLeft(4) + Vanename + sampling_step.ToString.PadLeft(12) + time.ToString.PadLeft(11) + vbNewLine)
+                Programm_RichTextBox.AppendText((cnt + 1).ToString.PadLeft(4) + Vanename + start.ToString.PadLeft(12) + duration.ToString.PadLeft(11) + vbNewLine)
 
                 Programm_RichTextBox.ScrollToCaret()
             Next
@@ -326,10 +327,10 @@ Partial Public Class Form1
         Programm_RichTextBox.AppendText(" ΟΜ. ΜΑΖΙ ΒΑΝΑ ΚΑΘΕ ΠΟΤΕ    ΑΡΧΗ      ΔΙΑΡΚΕΙΑ    ΤΕΛΟΣ " + vbNewLine)
         Programm_RichTextBox.AppendText("---------------------------------------------------------" + vbNewLine)
 
-        Dim vane, n, group, node, indexx As Short
-        Dim first As Integer
+        Dim vane, n, group, vnode, slot As Short
+        Dim dur As Integer
         Dim Sminlong, Sminlast As Long
-        Dim sampling_step, time As TimeSpan
+        Dim start, duration As TimeSpan
         Dim Sminstr, Xminstr, Fminstr As String
         Dim Every, Day As Byte
 
@@ -338,23 +339,23 @@ Partial Public Class Form1
 
             Sminlong = Exelist_time(x)
             vane = Exelist_vane(x)
-            first = Exelist_dur(x)
+            dur = Exelist_dur(x)
             group = Exelist_Group(x)
             n = Exelist_Mult(x)
             Every = Exelist_Every(x)
             Day = Exelist_Day(x)
 
-            time = TimeSpan.FromSeconds(first)
-            sampling_step = TimeSpan.FromSeconds(Sminlong)
+            duration = TimeSpan.FromSeconds(dur)
+            start = TimeSpan.FromSeconds(Sminlong)
 
-            node = vanepar(vane).Vnode
-            indexx = node Mod 10
+            vnode = vanepar(vane).Vnode
+            slot = vnode Mod 10
             Xminstr = " "
             Sminstr = " "
             Fminstr = " "
 
             ' Flags a vane whose node code ends in 0, which matches no local vane 1-4.
-            If indexx = 0 Then
+            If slot = 0 Then
                 Sminstr = "#"
                 ' SelectionColor applies to the text appended next and is reset to black after
                 ' each line.
@@ -362,7 +363,7 @@ Partial Public Class Form1
             End If
 
             ' Flags runs over 32400 s (9 h) or under 20 s.
-            If first > 32400 Or first < 20 Then
+            If dur > 32400 Or dur < 20 Then
                 Xminstr = "#"
                 Programm_RichTextBox.SelectionColor = Color.Red
             End If
@@ -379,8 +380,8 @@ Partial Public Class Form1
             Else
                 Vanename = vane.ToString.PadLeft(4)
             End If
-            Programm_RichTextBox.AppendText(group.ToString.PadLeft(3) + " |" + n.ToString.PadLeft(2) + " |" + Vanename + Sminstr + "|" + Every.ToString.PadLeft(3) + " |" + Day.ToString.PadLeft(3) + " |" + sampling_step.ToString.PadLeft(10) + Fminstr + "|" + _
-            time.ToString.PadLeft(9) + Xminstr + "|" + (time + sampling_step).ToString.PadLeft(10) + vbNewLine)
+            Programm_RichTextBox.AppendText(group.ToString.PadLeft(3) + " |" + n.ToString.PadLeft(2) + " |" + Vanename + Sminstr + "|" + Every.ToString.PadLeft(3) + " |" + Day.ToString.PadLeft(3) + " |" + start.ToString.PadLeft(10) + Fminstr + "|" + _
+            duration.ToString.PadLeft(9) + Xminstr + "|" + (duration + start).ToString.PadLeft(10) + vbNewLine)
 
             Programm_RichTextBox.ScrollToCaret()
             Programm_RichTextBox.SelectionColor = Color.Black
@@ -536,7 +537,7 @@ Partial Public Class Form1
     Private Sub Send_NodeRec(ByVal Node As Byte)
         Dim j, v As Integer
         Dim a, v1, v2, n, cnt, stsp, stst As Byte
-        Dim sampling_step As Integer
+        Dim start As Integer
         Dim action As Byte = 0
         Dim Every, Day As Byte
 
@@ -564,7 +565,7 @@ Partial Public Class Form1
             ' the lower 2 bits. Example: 600 s on vane 3 gives 300 * 4 + 2 = 1202, sent as bytes
             ' B2 04. Odd seconds are rounded to whole 2-second units.
             v = Node_Prg_dur(Node, n) / 2
-            sampling_step = Node_Prg_time(Node, n) / 2
+            start = Node_Prg_time(Node, n) / 2
             a = Node_Prg_vane(Node, n) - 1
             ' 16383 is the halved 32766 filler duration from Update_node_progsteps and is sent as
             ' FFFF instead of being packed, so a real duration must stay below 32766 s to be told
@@ -578,8 +579,8 @@ Partial Public Class Form1
             v2 = (v And &HFF00L) / 256    'High byte
             TXbuff(j + 0) = v1
             TXbuff(j + 1) = v2
-            TXbuff(j + 2) = sampling_step And &HFFL    'Low byte
-            TXbuff(j + 3) = (sampling_step And &HFF00L) / 256      'High byte
+            TXbuff(j + 2) = start And &HFFL    'Low byte
+            TXbuff(j + 3) = (start And &HFF00L) / 256      'High byte
             Day = Node_Prg_day(Node, n)
             Every = Node_Prg_Every(Node, n)
             ' Day fills the low nibble and Every the high nibble, so each must be 0-15. For
@@ -677,26 +678,26 @@ Partial Public Class Form1
 
 
     End Sub
-    Private Sub Last_rercent_Send()
+    Private Sub Last_percent_Send()
         ' Records the end index of the packet just sent, and the acknowledgement copies it into
         ' boxD.
         boxC(Last_Dest).Text = Node_Temp(Last_Dest) 'Write External pointer to screen
         Node_state(Last_Dest) = 2  'waiting ACK  for current
     End Sub
-    Private Sub Send_rercent_Ack(ByVal N As Byte)
+    Private Sub Send_percent_Ack(ByVal N As Byte)
 
         boxD(N).Text = boxC(N).Text  'put Ok to send grid
         If sec_cnt < (Trans_Rate - 1) Then sec_cnt = Trans_Rate - 1
         Node_state(N) = 1  'mark ready for  send
 
     End Sub
-    Private Sub Send_rercent_Nack(ByVal N As Byte)
+    Private Sub Send_percent_Nack(ByVal N As Byte)
 
     End Sub
 
     Public Sub Send_PercRec(ByVal N As Byte)
         Dim i As Byte = 0
-        Dim sampling_step, tempint As Integer
+        Dim start, time_now As Integer
         Dim stsp, subsize, cnt, action As Byte
         Dim time As String
 
@@ -705,10 +706,10 @@ Partial Public Class Form1
         Next
 
         time = TimeOfDay.ToString("HH:mm:ss")
-        tempint = GetSecs(time)
+        time_now = GetSecs(time)
         ' The current time of day goes out in 2-second units. For example, 12:00:00 is 43200 s and
         ' is sent as 21600 (bytes 60 54).
-        If tempint > 0 Then tempint = tempint / 2
+        If time_now > 0 Then time_now = time_now / 2
 
         subsize = Wprograms.Count
         ' Starts after the last acknowledged program, since boxC equals boxD whenever the node is
@@ -731,16 +732,16 @@ Partial Public Class Form1
         ' Program packets carry 0 in this byte.
         TXbuff(4) = 1                   'id data  
         TXbuff(5) = i                   'no 
-        TXbuff(6) = tempint And &HFFL   'low byte  time now
-        TXbuff(7) = (tempint And &HFF00L) / 256     'high byte
+        TXbuff(6) = time_now And &HFFL   'low byte  time now
+        TXbuff(7) = (time_now And &HFF00L) / 256     'high byte
         i = 8
 
         Node_Temp(N) = action   'copy External pointer
 
         For cnt = stsp To action - 1
-            sampling_step = GetSecs(Wprograms(cnt).time.ToString("HH:mm:ss")) / 2
-            TXbuff(i + 0) = sampling_step And &HFFL    'Low byte
-            TXbuff(i + 1) = (sampling_step And &HFF00L) / 256       'High byte
+            start = GetSecs(Wprograms(cnt).time.ToString("HH:mm:ss")) / 2
+            TXbuff(i + 0) = start And &HFFL    'Low byte
+            TXbuff(i + 1) = (start And &HFF00L) / 256       'High byte
             ' Dperc is sent as a single byte.
             TXbuff(i + 2) = Wprograms(cnt).Dperc    'Duration percent
             i = i + 3

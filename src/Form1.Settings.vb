@@ -146,16 +146,16 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub LoadiniFile(ByVal inifile As String)
         Dim Theline As String
-        Dim KV As String
+        Dim key As String
         Dim i, j, len As Integer
         Dim n_str, x_str, y_str As String
         Dim v_str, vx_str, vy_str As String
         Dim Idx As Short
-        Dim sample As Point
+        Dim winloc As Point
 
-        ' sample starts at the current window position. If ApLocX or ApLocY is missing, that
+        ' winloc starts at the current window position. If ApLocX or ApLocY is missing, that
         ' coordinate keeps its current value.
-        sample = Me.Location
+        winloc = Me.Location
         Try
             FileOpen(1, inifile, OpenMode.Input)
             Do While Not EOF(1)
@@ -167,11 +167,11 @@ Partial Public Class Form1
                 i = Theline.IndexOf("=")
                 len = Theline.Length
                 If i > 1 Then
-                    KV = Theline.Substring(0, i - 1)
+                    key = Theline.Substring(0, i - 1)
                     Theline = Theline.Substring(i + 2, len - i - 2)
                     len = Theline.Length
 
-                    Select Case KV
+                    Select Case key
                         Case "Node"
                             ' Each field is found by the first place its letter appears. The
                             ' letter is followed by "=", so the digits start two characters later
@@ -255,22 +255,22 @@ Partial Public Class Form1
                         Case "ApWidth"
                             Width = CInt(Theline)
                         Case "ApLocX"
-                            sample.X = CInt(Theline)
-                            If sample.X < 0 Then
-                                sample.X = 0
+                            winloc.X = CInt(Theline)
+                            If winloc.X < 0 Then
+                                winloc.X = 0
                             End If
                             ' Values past the limit go back to 0, not to 1400. The window is then
                             ' placed at the left edge.
-                            If sample.X > 1400 Then
-                                sample.X = 0
+                            If winloc.X > 1400 Then
+                                winloc.X = 0
                             End If
                         Case "ApLocY"
-                            sample.Y = CInt(Theline)
-                            If sample.Y < 0 Then
-                                sample.Y = 0
+                            winloc.Y = CInt(Theline)
+                            If winloc.Y < 0 Then
+                                winloc.Y = 0
                             End If
-                            If sample.Y > 600 Then
-                                sample.Y = 0
+                            If winloc.Y > 600 Then
+                                winloc.Y = 0
                             End If
                         Case "NodeDR"
                             NDR_value.Text = Theline
@@ -302,7 +302,7 @@ Partial Public Class Form1
                     End Select
                     ' This runs after every line that has a key, so the window moves each time.
                     ' Its final place is set by the last ApLocX and ApLocY read.
-                    Me.Location = sample
+                    Me.Location = winloc
                 End If
 
             Loop

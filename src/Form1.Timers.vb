@@ -84,7 +84,7 @@ STOP1:
                         Case Is = 2
                             Last_vane_par_Send()
                         Case Is = 3
-                            Last_rercent_Send()
+                            Last_percent_Send()
                     End Select
             End Select
             Exit Sub
@@ -209,7 +209,7 @@ LD2:
                     Case Is = 2
                         Send_vane_par_Ack(N)
                     Case Is = 3
-                        Send_rercent_Ack(N)
+                        Send_percent_Ack(N)
                 End Select
 
                 '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -223,7 +223,7 @@ LD2:
                     Case Is = 2
                         Send_vane_par_Nack(N)
                     Case Is = 3
-                        Send_rercent_Nack(N)
+                        Send_percent_Nack(N)
                 End Select
                 ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                 'request to send data
@@ -423,24 +423,22 @@ LB4:
 
                         For i = 0 To 3
                             V = Node_vane(N, i + 1)
-                            Dim kase As Int32
-                            Dim daa As Byte
-                            Dim Nextstring As Byte
+                            Dim nexttime As Int32
+                            Dim nextday As Byte
                             Dim Vnext As String
                             ' Each vane has 3 bytes from index 12: next time low/high in 2-second
                             ' units, then a day count.
-                            kase = RxbuffLH(12 + i * 3) * 2
-                            daa = RXbuff(14 + i * 3)
-                            vanepar(V).Next_time = kase
-                            vanepar(V).Next_day = daa
-                            Vnext = daa.ToString.PadLeft(2) & "+ " & TimeSpan.FromSeconds(kase).ToString.PadLeft(10)
-                            Nextstring = Vnext.Length
+                            nexttime = RxbuffLH(12 + i * 3) * 2
+                            nextday = RXbuff(14 + i * 3)
+                            vanepar(V).Next_time = nexttime
+                            vanepar(V).Next_day = nextday
+                            Vnext = nextday.ToString.PadLeft(2) & "+ " & TimeSpan.FromSeconds(nexttime).ToString.PadLeft(10)
 
                             ' Once the time reaches a day, TimeSpan prints "d.hh:mm:ss". For 90000
                             ' s this gives "1.01:00:00", shown as "1 01:00:00".
                             Vnext = Vnext.Replace(".", " ")
                             ' A day value of 99 means no next run is scheduled.
-                            If daa = 99 Then Vnext = "--- --:--"
+                            If nextday = 99 Then Vnext = "--- --:--"
                             vanepar(V).Next_descr = Vnext
 
                             If VNxt(V) IsNot Nothing Then VNxt(V).Text = Vnext
@@ -672,8 +670,8 @@ AA1:
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Private Sub Send_time(N As Byte, Flags As Int16)
         Dim Tsec As Int32
-        Dim Thms As Byte
-        Dim Tmss As Byte
+        Dim Tlow As Byte
+        Dim Thigh As Byte
         Dim Thisday As Int32
         Dim wt As Int32
         Dim i As Int16
@@ -694,8 +692,8 @@ AA1:
             ' second's .5 to even.
             Tsec = Tsec / 2
         End If
-        Thms = Tsec And &HFF
-        Tmss = (Tsec And &HFF00) / &H100
+        Tlow = Tsec And &HFF
+        Thigh = (Tsec And &HFF00) / &H100
         ' Node 0 builds a broadcast with 0xFF, 0xFE in the address bytes. Any other N addresses
         ' that node.
         If N = 0 Then
@@ -717,8 +715,8 @@ AA1:
         End If
 
         If Int32.TryParse(Wait_time.Text, wt) = False Then wt = 0
-        TXbuff(6) = Thms
-        TXbuff(7) = Tmss
+        TXbuff(6) = Tlow
+        TXbuff(7) = Thigh
         TXbuff(8) = VDR_value.Text And &HFF
         TXbuff(9) = NDR_value.Text And &HFF
         If Int32.TryParse(Global_percent.Text, wt) = False Then wt = 100
@@ -878,7 +876,7 @@ AA1:
     Private Sub List_Vanelog(V As Byte)
         Dim L1 As String
         Dim Vs As String
-        Dim Vn As Int16
+        Dim bar As Int16
         Dim Vnum As Int16
         Dim All_List As Byte
 
@@ -896,9 +894,9 @@ AA1:
                 While Not (L1) Is Nothing
                     ' "MV" entries do not parse, so they become 0 and are listed only when V is 0,
                     ' which lists everything.
-                    Vn = L1.IndexOf("|")
-                    If Vn > 0 Then
-                        Vs = L1.Substring(Vn + 1, 3)
+                    bar = L1.IndexOf("|")
+                    If bar > 0 Then
+                        Vs = L1.Substring(bar + 1, 3)
                         If Int32.TryParse(Vs, Vnum) = False Then Vnum = 0
                         If V = 0 Then Vnum = 0
                         If Vnum = V Then
